@@ -22,9 +22,9 @@ Public Class Frm_Inicio
     Private Const ODBC_REMOVE_DSN As Integer = 3
     Private Const vbAPINull As Long = 0
 
-    Private Declare Function SQLConfigDataSource Lib "ODBCCP32.dll" (ByVal hwndParent As IntPtr, _
-        ByVal fRequest As Integer, ByVal lpszDriver As String, _
-        ByVal lpszAttributes As String) As Long
+    Private Declare Unicode Function SQLConfigDataSource Lib "ODBCCP32.dll" Alias "SQLConfigDataSourceW" (ByVal hwndParent As IntPtr, _
+        ByVal fRequest As Integer, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpszDriver As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal lpszAttributes As String) As Long
 
     Private Sub But_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
