@@ -123,7 +123,7 @@ Public Class Frm_Inicio
         li_rastrear = li_longitud - 1
         While (li_rastrear >= 1)
             ls_car = as_entrada.Substring(li_rastrear, 1)
-            If (ls_car.Equals("\") Or ls_car.Equals(":")) Then
+            If (ls_car.Equals("\") Or ls_car.Equals(":") Or ls_car.Equals("/")) Then
                 Exit While
             End If
             li_rastrear = li_rastrear - 1
@@ -474,7 +474,7 @@ Public Class Frm_Inicio
         RTB_PI_ING.Refresh()
 
         Dim ls_directorio As String
-        Dim ls_origen As String = Diagnostics.Process.GetCurrentProcess.MainModule.FileName
+        Dim ls_origen As String = Application.ExecutablePath
 
         ls_directorio = ""
         ls_directorio = Saca_Directorio(ls_origen)
@@ -506,7 +506,7 @@ Public Class Frm_Inicio
         RTB_PI.Refresh()
         RTB_PI_ING.Refresh()
 
-        Dim ls_origen As String = Diagnostics.Process.GetCurrentProcess.MainModule.FileName
+        Dim ls_origen As String = Application.ExecutablePath
 
         Dim ls_ejecutorsybase As String = ""
 
