@@ -12,7 +12,7 @@ Module Ayudas
 
     ' Ticks the licence, points the install at a new folder and a new database name, and clicks Install.
     Function Instala(ByVal af_inicio As Frm_Inicio, ByVal as_bd As String, ByVal as_contrasenya As String) As String
-        Dim ls_carpeta As String = Path.Combine(Path.GetTempPath(), "vc_" & Guid.NewGuid().ToString("N"))
+        Dim ls_carpeta As String = Carpeta_Nueva("vc_")
         af_inicio.Txt_directorio.Text = ls_carpeta
         af_inicio.Txt_bd.Text = as_bd
         af_inicio.Txt_usuario.Text = ServidorSql.as_usuario
@@ -20,6 +20,11 @@ Module Ayudas
         af_inicio.Cbx_licencia.Checked = True
         af_inicio.But_Instalar.PerformClick()
         Return ls_carpeta
+    End Function
+
+    ' A folder name under the temporary folder that nothing uses yet.
+    Function Carpeta_Nueva(ByVal as_prefijo As String) As String
+        Return Path.Combine(Path.GetTempPath(), as_prefijo & Guid.NewGuid().ToString("N"))
     End Function
 
     Function Nombre_Bd() As String
@@ -34,7 +39,7 @@ Public Class ServidorSql
 
     Public Const as_usuario As String = "sa"
     Public Const as_contrasenya As String = "Prueba.1"
-    Public ReadOnly ls_datos As String = Path.Combine(Path.GetTempPath(), "sqld_" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly ls_datos As String = Carpeta_Nueva("sqld_")
     Private ReadOnly lp_servidor As Process
 
     Public Sub New()

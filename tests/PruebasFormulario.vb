@@ -30,7 +30,7 @@ Public Class PruebasFormulario
     <Fact>
     Public Sub Instalar_sin_licencia_se_niega_y_no_hace_nada()
         Using lf_inicio As Frm_Inicio = Abre_Formulario()
-            Dim ls_carpeta As String = Path.Combine(Path.GetTempPath(), "vc_" & Guid.NewGuid().ToString("N"))
+            Dim ls_carpeta As String = Carpeta_Nueva("vc_")
             lf_inicio.Txt_directorio.Text = ls_carpeta
             lf_inicio.But_Instalar.PerformClick()
             Assert.Contains("Debe seleccionar -Acepta condiciones de licencia-.", lf_inicio.RTB_PI.Text)
