@@ -20,6 +20,7 @@ Public Class Frm_Inicio
     Private Const ODBC_ADD_DSN As Integer = 1
     Private Const ODBC_CONFIG_DSN As Integer = 2
     Private Const ODBC_REMOVE_DSN As Integer = 3
+    Private Const ODBC_ADD_SYS_DSN As Integer = 4
     Private Const vbAPINull As Long = 0
 
     Private Declare Unicode Function SQLConfigDataSource Lib "ODBCCP32.dll" Alias "SQLConfigDataSourceW" (ByVal hwndParent As IntPtr, _
@@ -672,7 +673,7 @@ Public Class Frm_Inicio
         Attr = Attr & "Trusted_Connection=True" & vbNullChar
 
         'Calls the API function
-        AddSystemDSN = (AddSystemDSN = SQLConfigDataSource(vbAPINull, ODBC_ADD_DSN, Driver, Attr))
+        AddSystemDSN = (AddSystemDSN = SQLConfigDataSource(vbAPINull, ODBC_ADD_SYS_DSN, Driver, Attr))
 
     End Function
 
