@@ -910,7 +910,6 @@ Public Class Frm_Inicio
         Dim WshShell, MyShortcut
         WshShell = CreateObject("WScript.Shell")
         ShortCutPath = WshShell.SpecialFolders(ShortCutPath)
-        ShortCutPath = WshShell.SpecialFolders("Desktop")
 
         MyShortcut = WshShell.CreateShortcut(ShortCutPath & "\" & ShortCutname & ".lnk")
 
