@@ -650,11 +650,8 @@ Public Class Frm_Inicio
 
         Create_ShortCut(ls_appexe, "Desktop", as_comercial_aplicacion, ls_directorio, 1, ls_iconico, ls_argumento)
 
-        If lb_espanyol = True Then
-            RTB_PI.Text = RTB_PI.Text & " Enlace aplicación creado CORRECTO."
-        Else
-            RTB_PI_ING.Text = RTB_PI_ING.Text & " Link application created CORRECT."
-        End If
+        RTB_PI.Text = RTB_PI.Text & " Enlace aplicación creado CORRECTO."
+        RTB_PI_ING.Text = RTB_PI_ING.Text & " Link application created CORRECT."
         RTB_PI.Refresh()
         RTB_PI_ING.Refresh()
 

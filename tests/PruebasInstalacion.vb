@@ -99,7 +99,7 @@ Public Class PruebasInstalacion
             Instala(lf_inicio, ls_bd, ServidorSql.as_contrasenya)
             Assert.Contains("ERROR when creating the database Database '" & ls_bd & "' already exists.", lf_inicio.RTB_PI_ING.Text)
             Assert.Contains("Link application created CORRECT.", lf_inicio.RTB_PI_ING.Text)
-            Assert.DoesNotContain("Enlace aplicación creado CORRECTO.", lf_inicio.RTB_PI.Text)
+            Assert.Contains("Enlace aplicación creado CORRECTO.", lf_inicio.RTB_PI.Text)
         End Using
     End Sub
 
