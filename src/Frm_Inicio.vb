@@ -545,84 +545,91 @@ Public Class Frm_Inicio
         Dim ls_linea As String = ""
         Dim ls_cadena As String = ""
 
-        Call Crea_Directorio(Txt_directorio.Text)
+        Try
+            Call Crea_Directorio(Txt_directorio.Text)
 
-        ls_linea = Txt_directorio.Text & "\" & as_fichero_ini
-        Dim FILE_NAME As String = ls_linea
+            ls_linea = Txt_directorio.Text & "\" & as_fichero_ini
+            Dim FILE_NAME As String = ls_linea
 
-        Dim objWriter As New System.IO.StreamWriter(FILE_NAME)
-
-
-        ls_cadena = " [BD_G2SC_ESSENTIALS] "
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " DBMS =  ""ODBC"""
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " Lock = ""RU"""
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " dbParm = "" ConnectString='DSN=" & _
-            Txt_bd.Text & ";UID=" & _
-            Txt_usuario.Text & ";PWD=" & _
-            Txt_contrasenya.Text & ";trusted_connection=No'," & _
-            "DelimitIdentifier='No'," & _
-            "CommitOnDisconnect='No'," & _
-            "DisableBind=1," & _
-            "Date=' \''dd/mm/yyyy\'' '," & _
-            "DateTime=' \''dd/mm/yyyy hh:mm:ss.000\'' '," & _
-            "Time=' \''hh:mm:ss.000\'' '," & _
-            "CursorScroll='Static'" & _
-            """"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " Formato_fecha = ""dd/mm/yyyy"""
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " Formato_hora = ""hh:mm"""
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " Tipo_BD = SQLSERVER "
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " AutoCommit = False "
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " preg_salir = S "
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = " Nivel = ESSENTIALS"
-        objWriter.WriteLine(ls_cadena)
-        objWriter.WriteLine("")
-
-        ls_cadena = "[Configuracion]"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = "Motor_BD = BD_G2SC_ESSENTIALS"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = "Adaptacion = isi"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = "Empresa_defecto = 1"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = "Empresa_fija = N"
-        objWriter.WriteLine(ls_cadena)
-        ls_cadena = "Caracter_term=·"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "Mensajes_usuario = NO"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "ruta_ayuda = """ & as_direccion_ayuda & """"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "ruta_ayuda_prefijo = """ & as_prefijo_ayuda & """"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "Titulo_aplicacion=VisionCredit - Entidades Financieras"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "Menu_principal = G2SC"
-        objWriter.WriteLine(ls_cadena)
-
-        ls_cadena = "preg_salir = S"
-        objWriter.WriteLine(ls_cadena)
-        objWriter.Close()
+            Using objWriter As New System.IO.StreamWriter(FILE_NAME)
 
 
-        RTB_PI.Text = RTB_PI.Text & " Configuración inicial creada CORRECTA."
-        RTB_PI_ING.Text = RTB_PI_ING.Text & " Initial configuration created CORRECT."
-        RTB_PI.Refresh()
-        RTB_PI_ING.Refresh()
+                ls_cadena = " [BD_G2SC_ESSENTIALS] "
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " DBMS =  ""ODBC"""
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " Lock = ""RU"""
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " dbParm = "" ConnectString='DSN=" & _
+                    Txt_bd.Text & ";UID=" & _
+                    Txt_usuario.Text & ";PWD=" & _
+                    Txt_contrasenya.Text & ";trusted_connection=No'," & _
+                    "DelimitIdentifier='No'," & _
+                    "CommitOnDisconnect='No'," & _
+                    "DisableBind=1," & _
+                    "Date=' \''dd/mm/yyyy\'' '," & _
+                    "DateTime=' \''dd/mm/yyyy hh:mm:ss.000\'' '," & _
+                    "Time=' \''hh:mm:ss.000\'' '," & _
+                    "CursorScroll='Static'" & _
+                    """"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " Formato_fecha = ""dd/mm/yyyy"""
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " Formato_hora = ""hh:mm"""
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " Tipo_BD = SQLSERVER "
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " AutoCommit = False "
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " preg_salir = S "
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = " Nivel = ESSENTIALS"
+                objWriter.WriteLine(ls_cadena)
+                objWriter.WriteLine("")
+
+                ls_cadena = "[Configuracion]"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = "Motor_BD = BD_G2SC_ESSENTIALS"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = "Adaptacion = isi"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = "Empresa_defecto = 1"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = "Empresa_fija = N"
+                objWriter.WriteLine(ls_cadena)
+                ls_cadena = "Caracter_term=·"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "Mensajes_usuario = NO"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "ruta_ayuda = """ & as_direccion_ayuda & """"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "ruta_ayuda_prefijo = """ & as_prefijo_ayuda & """"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "Titulo_aplicacion=VisionCredit - Entidades Financieras"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "Menu_principal = G2SC"
+                objWriter.WriteLine(ls_cadena)
+
+                ls_cadena = "preg_salir = S"
+                objWriter.WriteLine(ls_cadena)
+            End Using
+
+
+            RTB_PI.Text = RTB_PI.Text & " Configuración inicial creada CORRECTA."
+            RTB_PI_ING.Text = RTB_PI_ING.Text & " Initial configuration created CORRECT."
+            RTB_PI.Refresh()
+            RTB_PI_ING.Refresh()
+        Catch ex As Exception
+            RTB_PI.Text = RTB_PI.Text & " ERROR al crear la configuración inicial. " & ex.Message
+            RTB_PI_ING.Text = RTB_PI_ING.Text & " ERROR creating the initial configuration. " & ex.Message
+            RTB_PI.Refresh()
+            RTB_PI_ING.Refresh()
+        End Try
 
 
     End Sub
