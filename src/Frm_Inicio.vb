@@ -85,7 +85,7 @@ Public Class Frm_Inicio
     End Function
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Inicio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Txt_bd.Visible = False
         Lbl_bd.Visible = False
         CBox_Instancia.DataSource = instanciasInstaladas()
@@ -980,7 +980,7 @@ Public Class Frm_Inicio
 
     End Sub
 
-    Private Sub TabPage1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tbp_insesp.Click
+    Private Sub Tbp_insesp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tbp_insesp.Click
 
     End Sub
 
@@ -992,7 +992,7 @@ Public Class Frm_Inicio
 
     End Sub
 
-    Private Sub RichTextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RTB_PI_ING.TextChanged
+    Private Sub RTB_PI_ING_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RTB_PI_ING.TextChanged
 
     End Sub
 

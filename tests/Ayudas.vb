@@ -1,6 +1,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Opens the installer's window as the program does (Show runs Form1_Load) and fills in an install.
+' Opens the installer's window as the program does (Show runs Frm_Inicio_Load) and fills in an install.
 Module Ayudas
 
     Function Abre_Formulario() As Frm_Inicio
