@@ -41,12 +41,9 @@ Public Class Frm_Inicio
 
         Dim servers As System.Data.DataTable
         Dim instances As System.Data.Sql.SqlDataSourceEnumerator = System.Data.Sql.SqlDataSourceEnumerator.Instance
-        servers = New DataTable
         servers = instances.GetDataSources()
 
         If servers.Rows.Count > 0 Then
-
-            Dim dt As New List(Of String)
 
             For Each row As DataRow In servers.Rows
                 If String.IsNullOrEmpty(row("InstanceName").ToString()) Then
@@ -54,7 +51,6 @@ Public Class Frm_Inicio
                 Else
                     servercomp = row("ServerName") & "\\" & row("InstanceName")
                 End If
-                dt.Add(servercomp)
                 l_instancias.Add(servercomp)
             Next
 
@@ -113,12 +109,8 @@ Public Class Frm_Inicio
         Saca_Directorio = ""
         Dim li_longitud As Integer = 0
         Dim li_rastrear As Integer = 0
-        Dim li_iniciocopia As Integer = 0
         Dim ls_car As String = ""
 
-        Saca_Directorio = ""
-
-        li_longitud = 0
         li_longitud = as_entrada.Length
 
         li_rastrear = li_longitud - 1
@@ -144,12 +136,8 @@ Public Class Frm_Inicio
         Sube_Directorio = ""
         Dim li_longitud As Integer = 0
         Dim li_rastrear As Integer = 0
-        Dim li_iniciocopia As Integer = 0
         Dim ls_car As String = ""
 
-        Sube_Directorio = ""
-
-        li_longitud = 0
         li_longitud = as_entrada.Length
 
         li_rastrear = li_longitud - 1
@@ -184,8 +172,6 @@ Public Class Frm_Inicio
         RTB_PI_ING.Text = RTB_PI_ING.Text & Chr(13) & "Creating the database ...."
         RTB_PI.Refresh()
         RTB_PI_ING.Refresh()
-
-        Dim ls_servidor_sin_doblebarras As String = Replace$(CBox_Instancia.Text, "\\", "\")
 
         Dim cnn As SqlClient.SqlConnection
         Dim cmd As SqlClient.SqlCommand
@@ -477,12 +463,10 @@ Public Class Frm_Inicio
         Dim ls_directorio As String
         Dim ls_origen As String = Application.ExecutablePath
 
-        ls_directorio = ""
         ls_directorio = Saca_Directorio(ls_origen)
         ls_directorio = ls_directorio & "\" & as_carpeta_recursos & "\" & as_carpeta_aplicacion
 
-        Dim ls_destino As String = ""
-        ls_destino = Txt_directorio.Text
+        Dim ls_destino As String = Txt_directorio.Text
 
         Try
             DirectoryCopy(ls_directorio, ls_destino, True, True)
@@ -549,9 +533,8 @@ Public Class Frm_Inicio
             Call Crea_Directorio(Txt_directorio.Text)
 
             ls_linea = Txt_directorio.Text & "\" & as_fichero_ini
-            Dim FILE_NAME As String = ls_linea
 
-            Using objWriter As New System.IO.StreamWriter(FILE_NAME)
+            Using objWriter As New System.IO.StreamWriter(ls_linea)
 
 
                 ls_cadena = " [BD_G2SC_ESSENTIALS] "
@@ -636,13 +619,9 @@ Public Class Frm_Inicio
 
     Private Sub Sub_CreaEnlace()
 
-        Dim ls_origen As String = ""
-        Dim ls_destino As String = ""
         Dim ls_directorio As String = ""
         Dim ls_appexe As String = ""
         Dim ls_iconico As String = ""
-        Dim ls_desktop As String = ""
-        Dim ls_inicio As String = ""
         Dim ls_argumento As String = ""
 
         RTB_PI.Text = RTB_PI.Text & Chr(13) & "Creando enlace aplicación ..."
@@ -650,7 +629,6 @@ Public Class Frm_Inicio
         RTB_PI.Refresh()
         RTB_PI_ING.Refresh()
 
-        ls_directorio = ""
         ls_directorio = Txt_directorio.Text
         ls_appexe = ls_directorio & "\" & as_aplicacion
         ls_iconico = ls_directorio & "\" & as_ico_aplicacion
